@@ -53,7 +53,7 @@ Partial Public Class Form3
     End Enum
 
     Public Sub Disp_GridView()
-        Dim NeedColName As String = "Image"
+        Dim NeedColName As String = GridColumns.image.ToString
         Try
             DT_Config = ReadXML_AppConf()
 
@@ -85,11 +85,11 @@ Partial Public Class Form3
 
             'For clear image column
             Dim DT As New System.Data.DataTable
-            ' Binding an empty table clears the bound columns and rows. The unbound Image column
+            ' Binding an empty table clears the bound columns and rows. The unbound image column
             ' stays and is removed next.
             DT.Clear()
             DataGridView1.DataSource = DT
-            ' Remove throws ArgumentException if no column named Image exists, so InitProc must
+            ' Remove throws ArgumentException if no column named image exists, so InitProc must
             ' add it before the first call.
             DataGridView1.Columns.Remove(NeedColName)
             System.Threading.Thread.Sleep(200)
@@ -99,10 +99,12 @@ Partial Public Class Form3
             imgColum.ValuesAreIcons = False
             DataGridView1.Columns.Add(imgColum)
 
+            ' Rows take the stored height, since Mono does not size them to their text.
+            DataGridView1.RowTemplate.Height = CInt(DT_Config.font_rHeight)
             DataGridView1.DataSource = DT_Twit
             'GridColms mapping image col
             DataGridView1.Columns(GridColumns.image.ToString).Width = NUM_ColWidth_image     'DG Width
-            ' Index 2 is the text column. The Image column is added before binding, and the bound
+            ' Index 2 is the text column. The image column is added before binding, and the bound
             ' columns follow in DT_Twit's order (id, text, ...). With the designer width of 768
             ' this gives 768 - 90 = 678 pixels.
             DataGridView1.Columns(2).Width = DataGridView1.Width - (NUM_ColWidth_image + 30) 'Dg Text  Width 
@@ -216,7 +218,7 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' Order matters here. The image folder must exist before images are downloaded, and the Image
+    ''' Order matters here. The image folder must exist before images are downloaded, and the image
     ''' column before Disp_GridView removes it. DT_Twit needs its schema and key before JsonRead02
     ''' clones it. DT_Config must be loaded before DispProc, since WriteLog02 and JsonRead02 read
     ''' it.
@@ -248,7 +250,7 @@ Partial Public Class Form3
 
             'For image column
             Dim imgColum As New DataGridViewImageColumn
-            imgColum.Name = "Image"
+            imgColum.Name = GridColumns.image.ToString
             imgColum.ValuesAreIcons = False
             DataGridView1.Columns.Add(imgColum)
 
