@@ -87,9 +87,9 @@ Public Class frm_Set
             Dim ext_dmy As Object
             Dim num_mod As String
             Dim log_opt As String
-            ' This is relative to the current directory. Returned names start with ".\", for
-            ' example ".\ring.wav".
-            files = Directory.GetFiles(".\")
+            ' This is relative to the current directory. Returned names start with the folder,
+            ' for example "./ring.wav".
+            files = Directory.GetFiles(".")
 
             '   .wav ファイル以外は除外
             For Each File As String In files
@@ -98,8 +98,8 @@ Public Class frm_Set
                 ' in ".WAV" is not listed.
                 If ext_dmy = ".wav" Then
                     path_dmy = File
-                    ' This turns ".\ring.wav" into "ring.wav", the form stored in sound_fnm.
-                    File = File.Replace(".\", "")
+                    ' This turns "./ring.wav" into "ring.wav", the form stored in sound_fnm.
+                    File = Path.GetFileName(File)
                     ComboBox1.Items.Add(File)
                 End If
             Next
@@ -129,6 +129,8 @@ Public Class frm_Set
             End If
 
             txt_font_rHeight.Text = tpAC.font_rHeight
+            ' Both hidden boxes are filled, since closing the form validates them too.
+            txt_font_size.Text = tpAC.font_Size
             ' CInt rounds the stored size to a whole point, for example 9.75 becomes 10.
             lbl_font_dmy.Font = New Font(tpAC.font_family, CInt(tpAC.font_Size))
             Dim BackColor_dmy As Color
