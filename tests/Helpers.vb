@@ -30,9 +30,7 @@ Friend Module Helpers
 
     Public Sub RunUi(ByVal posts As Integer, ByVal test As Action(Of bt2Server.Bt2Server))
         Messages.Clear()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "bt2test_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Environment.CurrentDirectory = dir
+        NewWorkDir()
         Dim server As bt2Server.Bt2Server = StartServer(posts)
         Dim err As Exception = Nothing
         Dim th As New Thread(Sub()
@@ -55,6 +53,13 @@ Friend Module Helpers
         th.Join()
         server.Stop()
         If err IsNot Nothing Then Throw New Exception(err.Message & " messages: " & String.Join(" | ", Messages), err)
+    End Sub
+
+    ''' <summary>Makes a new empty working folder the current one.</summary>
+    Public Sub NewWorkDir()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "bt2test_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Environment.CurrentDirectory = dir
     End Sub
 
     ''' <summary>Users 1 (taro, pass 1111) and 2 (hanako); post i by user 1 + i Mod 2.</summary>
