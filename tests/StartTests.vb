@@ -28,6 +28,14 @@ Public Class StartTests
                      Assert.Equal({"hanako", "2222", "2", "90"}, {s.user_name, s.user_pass, s.user_id, s.font_rHeight})
                      Assert.Equal("bt2Box: hanako", Forms.Form3.Text)
                      Assert.Equal(3, Forms.Form3.DataGridView1.Rows.Count)
+
+                     ' From Form3's menu the account window returns to Form3.
+                     Forms.Form3.アカウントToolStripMenuItem.PerformClick()
+                     Assert.Equal("hanako", Forms.frm_Set2.txt_user_name.Text)
+                     Forms.frm_Set2.txt_user_id.Text = "1"
+                     Forms.frm_Set2.btn_ok.PerformClick()
+                     Assert.Equal("1", Settings().user_id)
+                     Assert.True(Forms.Form3.Visible And Forms.frm_Main.NUM_Stat = 1)
                  End Sub)
     End Sub
 
