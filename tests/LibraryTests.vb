@@ -41,7 +41,7 @@ Public Class LibraryTests
                                          Try
                                              Dim ctx As HttpListenerContext = listener.GetContext()
                                              Dim user As String = If(ctx.User Is Nothing, "", CType(ctx.User.Identity, HttpListenerBasicIdentity).Name & ":" & CType(ctx.User.Identity, HttpListenerBasicIdentity).Password & " ")
-                                             Requests.Add(ctx.Request.HttpMethod & " " & user & New StreamReader(ctx.Request.InputStream).ReadToEnd())
+                                             Requests.Add(ctx.Request.HttpMethod & ctx.Request.Url.Query & " " & user & New StreamReader(ctx.Request.InputStream).ReadToEnd())
                                              Dim b As Byte() = Text.Encoding.UTF8.GetBytes("[{""ret"":""0"",""msg"":""受け付けました""}]")
                                              ctx.Response.OutputStream.Write(b, 0, b.Length)
                                              ctx.Response.Close()
@@ -64,11 +64,12 @@ Public Class LibraryTests
             Dim cred As New NetworkCredential("taro", "1111")
             Const reply As String = "[{""ret"":""0"",""msg"":""受け付けました""}]"
             Assert.Equal(reply, HttpUtil.CallTweetAuthenticated("http://localhost:8098/auth/tl", cred, ""))
+            Assert.Equal(reply, HttpUtil.CallTweetAuthenticated("http://localhost:8098/auth/tl?uid=", cred, "1"))
             Assert.Equal(reply, HttpUtil.CallTweetAuthSend("http://localhost:8098/auth/up", cred, "こんにちは & さようなら"))
             Assert.Equal(reply, HttpUtil.Http_TweetSend("http://localhost:8098/p", "1", "1111", "日本語 100%"))
             Assert.Equal(reply, HttpUtil.Http_TweetSend_02("http://localhost:8098/p", "1", "1111", "uid=1&text=RT"))
             Assert.Equal(reply, HttpUtil.Http_snd_SB008("http://localhost:8098/p", "2", "2222"))
-            Assert.Equal({"GET taro:1111 ",
+            Assert.Equal({"GET taro:1111 ", "GET?uid=1 taro:1111 ",
                           "POST taro:1111 status=" & Web.HttpUtility.UrlEncode("こんにちは & さようなら"),
                           "POST uid=1&pass=1111&text=" & Web.HttpUtility.UrlEncode("日本語 100%"),
                           "POST uid=1&text=RT",

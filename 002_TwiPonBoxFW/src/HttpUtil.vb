@@ -8,11 +8,12 @@ Public Class HttpUtil
     Public Shared Function CallTweetAuthenticated(ByVal URL As String, ByVal Credentials As NetworkCredential, ByVal Data As String) As String
 
         Dim strEncodedTweet As String = HttpUtility.UrlEncode(Data)
-        Dim wr As System.Net.HttpWebRequest = System.Net.WebRequest.Create(URL)
+        ' A GET sends no body: the encoded data is appended to the URL, which ends in its key (for example "...?uid=").
+        Dim wr As System.Net.HttpWebRequest = System.Net.WebRequest.Create(URL & strEncodedTweet)
         wr.Method = "GET"
         wr.Credentials = Credentials
         wr.ContentType = "application/x-www-form-urlencoded"
-        wr.ContentLength = strEncodedTweet.Length
+        wr.ContentLength = 0
         wr.UserAgent = "CoDe Test"
         wr.Timeout = 30000                                                                  ' 0.5 Min
         System.Net.ServicePointManager.Expect100Continue = False
@@ -71,7 +72,7 @@ Public Class HttpUtil
     Public Shared Function Http_TweetSend(ByVal URL As String, ByVal s_uid As String, ByVal s_pass As String, ByVal Data As String) As String
 
         Dim strEncodedTweet As String = HttpUtility.UrlEncode(Data)
-        strEncodedTweet = String.Format("uid={0}&pass={1}&text={2}", s_uid, s_pass, strEncodedTweet)
+        strEncodedTweet = String.Format("uid={0}&pass={1}&text={2}", HttpUtility.UrlEncode(s_uid), HttpUtility.UrlEncode(s_pass), strEncodedTweet)
 
         '要求の作成
         Dim wr As System.Net.HttpWebRequest = System.Net.WebRequest.Create(URL)
@@ -141,7 +142,7 @@ Public Class HttpUtil
     Public Shared Function Http_snd_SB008(ByVal URL As String, ByVal s_uid As String, ByVal s_pass As String) As String
 
         Dim strEncodedTweet As String
-        strEncodedTweet = String.Format("uid={0}&pass={1}", s_uid, s_pass)
+        strEncodedTweet = String.Format("uid={0}&pass={1}", HttpUtility.UrlEncode(s_uid), HttpUtility.UrlEncode(s_pass))
 
         '要求の作成
         Dim wr As System.Net.HttpWebRequest = System.Net.WebRequest.Create(URL)

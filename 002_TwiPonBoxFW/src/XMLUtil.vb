@@ -23,11 +23,12 @@ Public Class XmlUtil
             Dim xSerializer As New XmlSerializer(GetType(Type.TwiPonAppClass))
             ' FileMode.Create replaces an existing file, so every call rewrites the whole
             ' settings file.
-            Dim fs As New FileStream(fnm, System.IO.FileMode.Create)
-            'シリアル化し、XMLファイルに保存する
-            xSerializer.Serialize(fs, cls)
-            'ファイルを閉じる
-            fs.Close()
+            Using fs As New FileStream(fnm, System.IO.FileMode.Create)
+                'シリアル化し、XMLファイルに保存する
+                xSerializer.Serialize(fs, cls)
+                'ファイルを閉じる
+                fs.Close()
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
@@ -45,12 +46,13 @@ Public Class XmlUtil
             Dim xSerializer As New XmlSerializer(GetType(Type.TwiPonAppClass))
             ' FileMode.Open needs the file to exist; a missing file throws, and the error goes
             ' to the caller.
-            Dim fs As New FileStream(fnm, System.IO.FileMode.Open)
-            'XMLファイルから、逆シリアル化
-            Dim MyPerson2 As Type.TwiPonAppClass = DirectCast(xSerializer.Deserialize(fs), Type.TwiPonAppClass)
-            'ファイルを閉じる
-            fs.Close()
-            Return (MyPerson2)
+            Using fs As New FileStream(fnm, System.IO.FileMode.Open)
+                'XMLファイルから、逆シリアル化
+                Dim MyPerson2 As Type.TwiPonAppClass = DirectCast(xSerializer.Deserialize(fs), Type.TwiPonAppClass)
+                'ファイルを閉じる
+                fs.Close()
+                Return (MyPerson2)
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
@@ -63,11 +65,12 @@ Public Class XmlUtil
         Const cTHIS_METHOD_NAME As String = "WriteXML_Stat"
         Try
             Dim xSerializer As New XmlSerializer(GetType(clsCM001))
-            Dim fs As New FileStream(fnm, System.IO.FileMode.Create)
-            'シリアル化し、XMLファイルに保存する
-            xSerializer.Serialize(fs, cls)
-            'ファイルを閉じる
-            fs.Close()
+            Using fs As New FileStream(fnm, System.IO.FileMode.Create)
+                'シリアル化し、XMLファイルに保存する
+                xSerializer.Serialize(fs, cls)
+                'ファイルを閉じる
+                fs.Close()
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
@@ -82,12 +85,13 @@ Public Class XmlUtil
             Dim xSerializer As New XmlSerializer(GetType(clsCM001))
             ' XML whose root does not match clsCM001 fails in Deserialize, and that error also
             ' reaches the caller.
-            Dim fs As New FileStream(fnm, System.IO.FileMode.Open)
-            'XMLファイルから、逆シリアル化
-            Dim MyPerson2 As clsCM001 = DirectCast(xSerializer.Deserialize(fs), clsCM001)
-            'ファイルを閉じる
-            fs.Close()
-            Return (MyPerson2)
+            Using fs As New FileStream(fnm, System.IO.FileMode.Open)
+                'XMLファイルから、逆シリアル化
+                Dim MyPerson2 As clsCM001 = DirectCast(xSerializer.Deserialize(fs), clsCM001)
+                'ファイルを閉じる
+                fs.Close()
+                Return (MyPerson2)
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
