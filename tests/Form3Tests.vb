@@ -151,4 +151,17 @@ Public Class Form3Tests
                  End Sub)
     End Sub
 
+    <Fact>
+    Public Sub EmptyFontSizeKeepsTheGridFontAndTheOptionsWindowsOwn()
+        RunUi(3, Sub(server)
+                     WriteSettings(Sub(c) c.font_Size = "")
+                     Dim f As bt2Box.Form3 = StartProgram()
+                     Assert.Equal(3, f.DataGridView1.Rows.Count)
+                     Dim s As bt2Box.frm_Set = OpenOptions(f)
+                     s.btn_ok.PerformClick()
+                     Assert.Empty(Messages)
+                     Assert.Equal(CStr(s.lbl_font_dmy.Font.Size), Settings().font_Size)
+                 End Sub)
+    End Sub
+
 End Class

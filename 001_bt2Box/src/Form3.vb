@@ -122,6 +122,7 @@ Partial Public Class Form3
                 ' fit the 60-pixel column.
                 orgImg = System.Drawing.Image.FromFile(GetImageFilePath(STR_user_id))
                 Dim btmImg As New Bitmap(orgImg, 48, 48)
+                orgImg.Dispose()
 
                 Dr.Cells(GridColumns.image.ToString).Value = btmImg
             Next
@@ -182,8 +183,10 @@ Partial Public Class Form3
             Dim s As New XmlSerializer(GetType(TwiPonAppClass))
             ' FileMode.Create overwrites an existing config file.
             writingFileStream = New FileStream(fnm, FileMode.Create)
-            s.Serialize(writingFileStream, cls)
-            writingFileStream.Close()
+            Using writingFileStream
+                s.Serialize(writingFileStream, cls)
+                writingFileStream.Close()
+            End Using
 
         Catch ex As Exception
             Throw ex
@@ -202,9 +205,10 @@ Partial Public Class Form3
 
             Dim Ser As New XmlSerializer(GetType(TwiPonAppClass))
             ' FileMode.Open throws FileNotFoundException when the config file is missing.
-            Dim fr As FileStream = New FileStream(fnm, FileMode.Open)
-            cls_Posts = DirectCast(Ser.Deserialize(fr), TwiPonAppClass)
-            fr.Close()
+            Using fr As FileStream = New FileStream(fnm, FileMode.Open)
+                cls_Posts = DirectCast(Ser.Deserialize(fr), TwiPonAppClass)
+                fr.Close()
+            End Using
 
             ReadXML_AppConf = cls_Posts
 
@@ -358,9 +362,9 @@ Partial Public Class Form3
                 ' hi" CRLF "●Abc, d" CRLF.
                 DRX(GridColumns.text.ToString) = STR_user_mentions & ": " & STR_text
                 DRX(GridColumns.text.ToString) += vbCrLf & "●" & STR_user_name & ", " & STR_created_at & vbCrLf
-                ' font_Size must be numeric here, since CInt of an empty string throws. At or
+                ' An empty font_Size leaves the grid's own small font, as in Disp_GridView. At or
                 ' below NUM_Min_font_Size one more line break is appended.
-                If CInt(DT_Config.font_Size) <= NUM_Min_font_Size Then
+                If DT_Config.font_Size = String.Empty OrElse CInt(DT_Config.font_Size) <= NUM_Min_font_Size Then
                     DRX(GridColumns.text.ToString) += vbCrLf
                 End If
 
@@ -437,6 +441,7 @@ Partial Public Class Form3
                 DRX(GridColumns.user_id.ToString) = STR_WORK_user_id
                 DRX(GridColumns.user_screen_name.ToString) = STR_WORK_user_mentions
                 DRX(GridColumns.user_profile_image_url.ToString) = dr(GridColumns.user_profile_image_url.ToString)
+                DRX(GridColumns.created_at.ToString) = dr(GridColumns.created_at.ToString)
 
                 ' A row that fails is skipped so the rest of the batch is still merged.
                 Try
@@ -570,23 +575,27 @@ Partial Public Class Form3
             Dim fs As FileStream
             Dim st As Stream
             Dim request As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
-            Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
-            st = response.GetResponseStream()
+            Using response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
+                st = response.GetResponseStream()
 
-            fs = New FileStream(filepath, FileMode.Create, FileAccess.Write)
+                fs = New FileStream(filepath, FileMode.Create, FileAccess.Write)
 
-            'Read i File. i -> bt_size
-            While True
-                ' ReadByte returns -1 only at end of stream. Any other value fits in a byte.
-                i = st.ReadByte()
-                If i = -1 Then
-                    Exit While
-                End If
-                fs.WriteByte(Convert.ToByte(i))
-            End While
+                Try
+                    'Read i File. i -> bt_size
+                    While True
+                        ' ReadByte returns -1 only at end of stream. Any other value fits in a byte.
+                        i = st.ReadByte()
+                        If i = -1 Then
+                            Exit While
+                        End If
+                        fs.WriteByte(Convert.ToByte(i))
+                    End While
 
-            fs.Close()
-            st.Close()
+                Finally
+                    fs.Close()
+                    st.Close()
+                End Try
+            End Using
 
         Catch ex As Exception
             WriteLog02(com.GetConfig("ErrorLog"), "[ERROR] " & ex.ToString)

@@ -131,8 +131,13 @@ Public Class frm_Set
             txt_font_rHeight.Text = tpAC.font_rHeight
             ' Both hidden boxes are filled, since closing the form validates them too.
             txt_font_size.Text = tpAC.font_Size
-            ' CInt rounds the stored size to a whole point, for example 9.75 becomes 10.
-            lbl_font_dmy.Font = New Font(tpAC.font_family, CInt(tpAC.font_Size))
+            ' CInt rounds the stored size to a whole point, for example 9.75 becomes 10. An empty
+            ' size keeps the label's own font, as Form3 keeps the grid's.
+            If tpAC.font_Size = String.Empty Then
+                txt_font_size.Text = lbl_font_dmy.Font.Size
+            Else
+                lbl_font_dmy.Font = New Font(tpAC.font_family, CInt(tpAC.font_Size))
+            End If
             Dim BackColor_dmy As Color
             Dim ForeColor_dmy As Color
 
