@@ -87,8 +87,7 @@ Public Class Form3Tests
                      WriteWav("ring.wav")
                      Dim f As bt2Box.Form3 = StartProgram()
                      HttpUtil.Http_TweetSend(bt2Box.com.GetConfig("url_Tweet"), "2", "2222", "新しい投稿")
-                     f.Timer1.Interval = 50
-                     WaitFor(Function() f.ToolStripStatusLabel1.Text.Contains("新着"))
+                     Tick(f)
                      Assert.Matches("^Last Update: \d\d/\d\d \d\d:\d\d /新着：1件$", f.ToolStripStatusLabel1.Text)
                      Assert.Equal("新着ツイートがあります。 1 件", f.NotifyIcon1.BalloonTipTitle)
                      Assert.Equal("hanako" & vbCrLf & "新しい投稿", f.NotifyIcon1.BalloonTipText)
@@ -96,8 +95,7 @@ Public Class Form3Tests
                      Assert.Equal({4L, 3L, 2L, 1L}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CLng(r.Cells("id").Value)))
 
                      ' The next refresh brings the same posts again: none is counted twice.
-                     f.ToolStripStatusLabel1.Text = ""
-                     WaitFor(Function() f.ToolStripStatusLabel1.Text <> "")
+                     Tick(f)
                      Assert.Equal(0, f.NUM_Count_Add)
                      Assert.Matches("^Last Update: \d\d/\d\d \d\d:\d\d$", f.ToolStripStatusLabel1.Text)
                      Assert.Equal(4, f.DT_Twit.Rows.Count)

@@ -21,6 +21,11 @@ Friend Module Helpers
         Dim client As Object = fld.GetValue(Nothing)
         Web.HttpUtility.UrlEncode("x y")
         fld.SetValue(Nothing, client)
+        ' Mono's sound player spins until it is stopped where ALSA has no device (no sound card):
+        ' ALSA gets a null one.
+        Dim alsa As String = Path.Combine(Path.GetTempPath(), "bt2test_asound.conf")
+        File.WriteAllText(alsa, "pcm.!default { type null }")
+        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", alsa)
     End Sub
 
     Public Const TimelineUrl As String = "http://localhost:8099/btrans/php/SB001.php?uid="
@@ -101,6 +106,11 @@ Friend Module Helpers
             Application.DoEvents()
             Thread.Sleep(20)
         Loop
+    End Sub
+
+    ''' <summary>Refreshes once, as Form3's timer does, with no second tick to race the checks.</summary>
+    Public Sub Tick(ByVal f As bt2Box.Form3)
+        GetType(Windows.Forms.Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Timer1, {EventArgs.Empty})
     End Sub
 
     ''' <summary>Closes each message box the program opens, keeping its text.</summary>
