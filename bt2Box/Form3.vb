@@ -104,10 +104,8 @@ Partial Public Class Form3
             DataGridView1.DataSource = DT_Twit
             'GridColms mapping image col
             DataGridView1.Columns(GridColumns.image.ToString).Width = NUM_ColWidth_image     'DG Width
-            ' Index 2 is the text column. The image column is added before binding, and the bound
-            ' columns follow in DT_Twit's order (id, text, ...). With the designer width of 768
-            ' this gives 768 - 90 = 678 pixels.
-            DataGridView1.Columns(2).Width = DataGridView1.Width - (NUM_ColWidth_image + 30) 'Dg Text  Width 
+            ' With the designer width of 768 this gives the text column 768 - 90 = 678 pixels.
+            DataGridView1.Columns(GridColumns.text.ToString).Width = DataGridView1.Width - (NUM_ColWidth_image + 30) 'Dg Text  Width 
 
             DataGridView1.Columns(GridColumns.text.ToString).DefaultCellStyle.WrapMode = DataGridViewTriState.True
             DataGridView1.Columns(GridColumns.text.ToString).DefaultCellStyle.Alignment = DataGridViewContentAlignment.TopLeft
@@ -285,7 +283,7 @@ Partial Public Class Form3
             Call DispProc()
 
             'work data
-            frm_Main.NUM_Stat = 1
+            frm_Main.NUM_Stat = AppStatus.run
 
         Catch ex As Exception
             Throw ex
@@ -505,8 +503,8 @@ Partial Public Class Form3
         Try
 
             'Call Twitter から取得する。 
-            If frm_Main.NUM_Stat = 1 Then
-                ' Fetches only once NUM_Stat is 1. Otherwise the existing STR_HTTP_Res is parsed
+            If frm_Main.NUM_Stat = AppStatus.run Then
+                ' Fetches only once NUM_Stat is run. Otherwise the existing STR_HTTP_Res is parsed
                 ' again.
                 frm_Main.ReadTweet()
             End If
@@ -725,11 +723,11 @@ Partial Public Class Form3
             DispProc()
 
             If NUM_Count_Add > 0 Then
-                ' 1 is the system beep, 2 plays sound_fnm, and any other value is silent.
+                ' Beep is the system beep, Wave plays sound_fnm, and any other value is silent.
                 Select Case DT_Config.sound
-                    Case 1
+                    Case SoundEnum.Beep
                         Beep()
-                    Case 2
+                    Case SoundEnum.Wave
                         PlaySound(DT_Config.sound_fnm)
                     Case Else
                         'Nothing

@@ -2,7 +2,7 @@ Public Class frm_Main
     Public DT_Config As TwiPonBoxFW.Type.TwiPonAppClass
     Public Shared STR_HTTP_Res As String
 
-    Public NUM_Stat As Integer = 0
+    Public NUM_Stat As Integer = TwiPonBoxFW.AppConst.AppStatus.start
 
     Private Sub frm_Main_Load( _
             ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -10,7 +10,7 @@ Public Class frm_Main
         Try
 
             Me.Hide()
-            NUM_Stat = 0
+            NUM_Stat = TwiPonBoxFW.AppConst.AppStatus.start
 
             ' On first run a default settings file is written before setup opens, so the next
             ' start goes to the start window.

@@ -23,11 +23,11 @@ Public Class frm_Set
 
             '   着信音の指定を取得するマスターファイルを生成
             If RadioSound_No.Checked Then
-                tpAC.sound = 0
+                tpAC.sound = SoundEnum.NoSound
             ElseIf RadioSound_Beep.Checked Then
-                tpAC.sound = 1
+                tpAC.sound = SoundEnum.Beep
             ElseIf RadioSound_wave.Checked Then
-                tpAC.sound = 2
+                tpAC.sound = SoundEnum.Wave
                 '   着信音コンボボックスのアイテムが未選択(インデックスが-1)なら
                 If ComboBox1.SelectedIndex < 0 Then
                     MsgBox("WAVE形式ファイルを選択して下さい。")
@@ -40,9 +40,9 @@ Public Class frm_Set
 
             '   ログ出力するかを取得するマスターファイルを生成
             If check_log.Checked = True Then
-                tpAC.log_opt = 1
+                tpAC.log_opt = LogOpt.on_val
             Else
-                tpAC.log_opt = 0
+                tpAC.log_opt = LogOpt.off_val
             End If
 
             ' This box is hidden, so it writes back the value init_Proc loaded or the default
@@ -107,13 +107,13 @@ Public Class frm_Set
             tpAC = Form3.ReadXML_AppConf()
             '   着信音の指定を蘇生
             num_mod = tpAC.sound
-            ' The string is converted to a number for the comparison. Any value other than 0, 1 or
-            ' 2 leaves the designer default of no sound.
-            If num_mod = 0 Then
+            ' The string is converted to a number for the comparison. Any value other than NoSound,
+            ' Beep or Wave leaves the designer default of no sound.
+            If num_mod = SoundEnum.NoSound Then
                 RadioSound_No.Checked = True
-            ElseIf num_mod = 1 Then
+            ElseIf num_mod = SoundEnum.Beep Then
                 RadioSound_Beep.Checked = True
-            ElseIf num_mod = 2 Then
+            ElseIf num_mod = SoundEnum.Wave Then
                 RadioSound_wave.Checked = True
                 ' If the stored name is not among the listed files, nothing is selected, and OK
                 ' will then ask for a file.
@@ -121,8 +121,8 @@ Public Class frm_Set
             End If
 
             log_opt = tpAC.log_opt
-            ' Any value other than 0 turns logging on.
-            If log_opt = 0 Then
+            ' Any value other than off_val turns logging on.
+            If log_opt = LogOpt.off_val Then
                 check_log.Checked = False
             Else
                 check_log.Checked = True
@@ -198,9 +198,9 @@ Public Class frm_Set
     '   戻値：なし
     ' ---------------------------------------------------------------------
     Private Sub btn_cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_cancel.Click
-        ' Only when NUM_Stat is 1 does Cancel return to Form3. Otherwise it ends the whole
+        ' Only when NUM_Stat is run does Cancel return to Form3. Otherwise it ends the whole
         ' program.
-        If frm_Main.NUM_Stat = 1 Then
+        If frm_Main.NUM_Stat = AppConst.AppStatus.run Then
             Form3.Timer1.Enabled = True
             Form3.Show()
             Me.Close()

@@ -26,7 +26,7 @@ Public Class frm_Set2
             TwiPonBoxFW.XmlUtil.WriteXML_AppConf(TwiPonBoxFW.AppConst.STR_FNM_Conf, tpAC)
 
             Me.Close()
-            If frm_Main.NUM_Stat = 1 Then
+            If frm_Main.NUM_Stat = TwiPonBoxFW.AppConst.AppStatus.run Then
                 Form3.Show()
             Else
                 frm_Start.Show()
@@ -37,7 +37,7 @@ Public Class frm_Set2
     End Sub
 
     Private Sub btn_cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_cancel.Click
-        If frm_Main.NUM_Stat = 1 Then
+        If frm_Main.NUM_Stat = TwiPonBoxFW.AppConst.AppStatus.run Then
             Form3.Timer1.Enabled = True
             Form3.Show()
             Me.Close()

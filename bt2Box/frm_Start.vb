@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Start window. Once shown it fetches the first timeline, which Form3's first DispProc parses
-''' while frm_Main.NUM_Stat is still 0, then opens Form3 and closes itself.
+''' while frm_Main.NUM_Stat is still start, then opens Form3 and closes itself.
 ''' </summary>
 Public Class frm_Start
 

@@ -95,7 +95,7 @@ Friend Module Helpers
     ''' <summary>Starts the program as its start does and waits for the timeline.</summary>
     Public Function StartProgram() As bt2Box.Form3
         Forms.frm_Main.Show()
-        WaitFor(Function() Forms.frm_Main.NUM_Stat = 1)
+        WaitFor(Function() Forms.frm_Main.NUM_Stat = AppConst.AppStatus.run)
         Return Forms.Form3
     End Function
 

@@ -23,7 +23,7 @@ Public Class StartTests
                      f.txt_user_pass.Text = "2222"
                      f.txt_user_id.Text = "2"
                      f.btn_ok.PerformClick()
-                     WaitFor(Function() Forms.frm_Main.NUM_Stat = 1)
+                     WaitFor(Function() Forms.frm_Main.NUM_Stat = AppConst.AppStatus.run)
                      Dim s As Type.TwiPonAppClass = Settings()
                      Assert.Equal({"hanako", "2222", "2", "90"}, {s.user_name, s.user_pass, s.user_id, s.font_rHeight})
                      Assert.Equal("bt2Box: hanako", Forms.Form3.Text)
@@ -35,7 +35,7 @@ Public Class StartTests
                      Forms.frm_Set2.txt_user_id.Text = "1"
                      Forms.frm_Set2.btn_ok.PerformClick()
                      Assert.Equal("1", Settings().user_id)
-                     Assert.True(Forms.Form3.Visible And Forms.frm_Main.NUM_Stat = 1)
+                     Assert.True(Forms.Form3.Visible And Forms.frm_Main.NUM_Stat = AppConst.AppStatus.run)
                  End Sub)
     End Sub
 
