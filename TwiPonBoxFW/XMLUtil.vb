@@ -48,10 +48,10 @@ Public Class XmlUtil
             ' to the caller.
             Using fs As New FileStream(fnm, System.IO.FileMode.Open)
                 'XMLファイルから、逆シリアル化
-                Dim MyPerson2 As Type.TwiPonAppClass = DirectCast(xSerializer.Deserialize(fs), Type.TwiPonAppClass)
+                Dim rtnVal As Type.TwiPonAppClass = DirectCast(xSerializer.Deserialize(fs), Type.TwiPonAppClass)
                 'ファイルを閉じる
                 fs.Close()
-                Return (MyPerson2)
+                Return (rtnVal)
             End Using
         Catch ex As Exception
             Throw ex
@@ -87,10 +87,10 @@ Public Class XmlUtil
             ' reaches the caller.
             Using fs As New FileStream(fnm, System.IO.FileMode.Open)
                 'XMLファイルから、逆シリアル化
-                Dim MyPerson2 As clsCM001 = DirectCast(xSerializer.Deserialize(fs), clsCM001)
+                Dim rtnVal As clsCM001 = DirectCast(xSerializer.Deserialize(fs), clsCM001)
                 'ファイルを閉じる
                 fs.Close()
-                Return (MyPerson2)
+                Return (rtnVal)
             End Using
         Catch ex As Exception
             Throw ex

@@ -197,18 +197,18 @@ Partial Public Class Form3
 
         Try
 
-            Dim cls_Posts As TwiPonAppClass 'create cls
+            Dim cls_Conf As TwiPonAppClass 'create cls
 
             Dim fnm As String = STR_FNM_Conf 'XML file
 
             Dim Ser As New XmlSerializer(GetType(TwiPonAppClass))
             ' FileMode.Open throws FileNotFoundException when the config file is missing.
             Using fr As FileStream = New FileStream(fnm, FileMode.Open)
-                cls_Posts = DirectCast(Ser.Deserialize(fr), TwiPonAppClass)
+                cls_Conf = DirectCast(Ser.Deserialize(fr), TwiPonAppClass)
                 fr.Close()
             End Using
 
-            ReadXML_AppConf = cls_Posts
+            ReadXML_AppConf = cls_Conf
 
         Catch ex As Exception
             Throw ex
@@ -340,14 +340,14 @@ Partial Public Class Form3
                 Dim STR_user_id As String
                 Dim STR_user_name As String
                 Dim STR_user_profile_image_url As String
-                Dim STR_user_mentions As Object
+                Dim STR_user_screen_name As Object
                 Dim STR_text As String
                 Dim STR_created_at As String
 
                 STR_user_id = d("user")("ID")
                 STR_user_name = d("user")("USER_NAME")
                 STR_user_profile_image_url = d("user")("IMAGE_FNM")
-                STR_user_mentions = d("user")("SCREEN_NAME")
+                STR_user_screen_name = d("user")("SCREEN_NAME")
                 STR_text = d("TEXT")
                 STR_created_at = d("CREATEAT")
 
@@ -358,7 +358,7 @@ Partial Public Class Form3
                 ' Display text is the screen name, the post, then the name and date on the next
                 ' line. For example, screen "abc", text "hi", name "Abc" and date "d" give "abc:
                 ' hi" CRLF "●Abc, d" CRLF.
-                DRX(GridColumns.text.ToString) = STR_user_mentions & ": " & STR_text
+                DRX(GridColumns.text.ToString) = STR_user_screen_name & ": " & STR_text
                 DRX(GridColumns.text.ToString) += vbCrLf & "●" & STR_user_name & ", " & STR_created_at & vbCrLf
                 ' An empty font_Size leaves the grid's own small font, as in Disp_GridView. At or
                 ' below NUM_Min_font_Size one more line break is appended.
@@ -370,7 +370,7 @@ Partial Public Class Form3
                 ' column.
                 DRX(GridColumns.text_02.ToString) = STR_text
                 DRX(GridColumns.user_id.ToString) = STR_user_id
-                DRX(GridColumns.user_screen_name.ToString) = STR_user_mentions
+                DRX(GridColumns.user_screen_name.ToString) = STR_user_screen_name
                 DRX(GridColumns.user_profile_image_url.ToString) = STR_user_profile_image_url
                 DRX(GridColumns.created_at.ToString) = STR_created_at
                 DTJ.Rows.Add(DRX)
@@ -420,7 +420,7 @@ Partial Public Class Form3
             Dim STR_WORK_TEXT As String
             Dim STR_WORK_user_id As String
             Dim STR_WORK_user_profile_image_url As String
-            Dim STR_WORK_user_mentions As Object
+            Dim STR_WORK_user_screen_name As Object
 
             DT_Work = DT_Twit.Copy
 
@@ -429,7 +429,7 @@ Partial Public Class Form3
 
                 STR_WORK_user_id = dr(GridColumns.user_id.ToString)
                 STR_WORK_user_profile_image_url = dr(GridColumns.user_profile_image_url.ToString)
-                STR_WORK_user_mentions = dr(GridColumns.user_screen_name.ToString)
+                STR_WORK_user_screen_name = dr(GridColumns.user_screen_name.ToString)
                 STR_WORK_TEXT = dr(GridColumns.text.ToString)
 
                 DRX = DT_Work.NewRow
@@ -437,7 +437,7 @@ Partial Public Class Form3
                 DRX(GridColumns.text.ToString) = STR_WORK_TEXT
                 DRX(GridColumns.text_02.ToString) = dr(GridColumns.text_02.ToString)
                 DRX(GridColumns.user_id.ToString) = STR_WORK_user_id
-                DRX(GridColumns.user_screen_name.ToString) = STR_WORK_user_mentions
+                DRX(GridColumns.user_screen_name.ToString) = STR_WORK_user_screen_name
                 DRX(GridColumns.user_profile_image_url.ToString) = dr(GridColumns.user_profile_image_url.ToString)
                 DRX(GridColumns.created_at.ToString) = dr(GridColumns.created_at.ToString)
 
@@ -512,30 +512,30 @@ Partial Public Class Form3
             Dim DT_JsonR As System.Data.DataTable
             Dim DT_Merge As System.Data.DataTable
             Dim DT_Sorted As System.Data.DataTable
-            Dim DT_10Limit As System.Data.DataTable
+            Dim DT_Limit As System.Data.DataTable
 
             '''Response解析
             WriteLog02(com.GetConfig("Log"), frm_Main.STR_HTTP_Res)
             DT_JsonR = JsonRead02(frm_Main.STR_HTTP_Res)
 
-            '''表示件数(10件)
+            '''表示件数(NUM_MAX_Count件)
             DT_Merge = DataMerge_Json02(DT_JsonR)
 
             'IDの大きい順にソート
             DT_Sorted = SortDataTable(DT_Merge, GridColumns.id.ToString & " DESC")
-            DT_10Limit = New System.Data.DataTable
+            DT_Limit = New System.Data.DataTable
             ' Clone copies the schema and the primary key without rows, so the trimmed table still
             ' rejects duplicate ids.
-            DT_10Limit = DT_Twit.Clone
+            DT_Limit = DT_Twit.Clone
             For Each dr As System.Data.DataRow In DT_Sorted.Rows
-                If DT_10Limit.Rows.Count < NUM_MAX_Count Then
-                    DT_10Limit.ImportRow(dr)
+                If DT_Limit.Rows.Count < NUM_MAX_Count Then
+                    DT_Limit.ImportRow(dr)
                 End If
             Next
 
             'データグリッドの更新
             DT_Twit = New System.Data.DataTable
-            DT_Twit = DT_10Limit.Copy
+            DT_Twit = DT_Limit.Copy
 
         Catch ex As Exception
             WriteLog02(com.GetConfig("ErrorLog"), "[ERROR] " & ex.ToString)
