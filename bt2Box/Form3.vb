@@ -328,8 +328,7 @@ Partial Public Class Form3
         Try
 
             'データテーブルを作成
-            Dim DTJ As New System.Data.DataTable
-            DTJ = DT_Twit.Clone
+            Dim DTJ As System.Data.DataTable = DT_Twit.Clone
 
             'JSON文字列からArrayオブジェクトを復元
             Dim js As New JavaScriptSerializer()
@@ -419,7 +418,6 @@ Partial Public Class Form3
             Dim DT_Work As System.Data.DataTable
             Dim STR_WORK_TEXT As String
             Dim STR_WORK_user_id As String
-            Dim STR_WORK_user_profile_image_url As String
             Dim STR_WORK_user_screen_name As Object
 
             DT_Work = DT_Twit.Copy
@@ -428,7 +426,6 @@ Partial Public Class Form3
             For Each dr As System.Data.DataRow In dt.Rows
 
                 STR_WORK_user_id = dr(GridColumns.user_id.ToString)
-                STR_WORK_user_profile_image_url = dr(GridColumns.user_profile_image_url.ToString)
                 STR_WORK_user_screen_name = dr(GridColumns.user_screen_name.ToString)
                 STR_WORK_TEXT = dr(GridColumns.text.ToString)
 
@@ -523,7 +520,6 @@ Partial Public Class Form3
 
             'IDの大きい順にソート
             DT_Sorted = SortDataTable(DT_Merge, GridColumns.id.ToString & " DESC")
-            DT_Limit = New System.Data.DataTable
             ' Clone copies the schema and the primary key without rows, so the trimmed table still
             ' rejects duplicate ids.
             DT_Limit = DT_Twit.Clone
@@ -534,7 +530,6 @@ Partial Public Class Form3
             Next
 
             'データグリッドの更新
-            DT_Twit = New System.Data.DataTable
             DT_Twit = DT_Limit.Copy
 
         Catch ex As Exception
@@ -717,8 +712,6 @@ Partial Public Class Form3
             ' Stopped during the refresh so a slow fetch cannot overlap the next tick. Both exit
             ' paths restart it.
             Timer1.Enabled = False
-            Dim bof_rec_ct As Integer = 0
-            bof_rec_ct = DT_Twit.Rows.Count
 
             DispProc()
 

@@ -42,8 +42,6 @@ Public Class frm_Main
             '設定の読み込み
 
             DT_Config = TwiPonBoxFW.XmlUtil.ReadXML_AppConf()
-            Dim nwc As New System.Net.NetworkCredential( _
-                DT_Config.user_name, DT_Config.user_pass)
 
             '''''''''''''''''''''''''''''''''''''''' Tweet ''''
             STR_HTTP_Res = GetHttpStr( _

@@ -83,7 +83,6 @@ Public Class frm_Set
         Try
             Dim tpAC As TwiPonAppClass
             Dim files() As String
-            Dim path_dmy As String
             Dim ext_dmy As Object
             Dim num_mod As String
             Dim log_opt As String
@@ -97,7 +96,6 @@ Public Class frm_Set
                 ' The extension is compared as written, so under binary comparison a file ending
                 ' in ".WAV" is not listed.
                 If ext_dmy = ".wav" Then
-                    path_dmy = File
                     ' This turns "./ring.wav" into "ring.wav", the form stored in sound_fnm.
                     File = Path.GetFileName(File)
                     ComboBox1.Items.Add(File)
