@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports TwiPonBoxFW
 
-''' <summary>Options, refresh, tray and logs of Form3 (issue: options window, refresh with notification, tray and logs).</summary>
+''' <summary>Options, refresh, tray and logs of Form3.</summary>
 Public Class Form3Tests
 
     Private Shared Function OpenOptions(ByVal f As bt2Box.Form3) As bt2Box.frm_Set

@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports TwiPonBoxFW
 
-''' <summary>The public calls of TwiPonBoxFW (issue: the library, each public call works for a caller).</summary>
+''' <summary>The public calls of TwiPonBoxFW.</summary>
 Public Class LibraryTests
 
     Private Shared ReadOnly Sjis As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")

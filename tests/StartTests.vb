@@ -1,6 +1,6 @@
 Imports TwiPonBoxFW
 
-''' <summary>The start, the account window and the timeline (issue: build, start and the missing classes).</summary>
+''' <summary>The start, the account window and the timeline.</summary>
 Public Class StartTests
 
     <Fact>
